@@ -83,7 +83,7 @@ Public Class ReportDialog
             Beep()
         End Try
     End Sub
-    Private Sub EmailLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub EmailLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles CopyrightLabel.LinkClicked
         Process.Start("mailto:author@mail.example")
     End Sub
     ''' <summary>

@@ -199,4 +199,14 @@ Public Class PlugInTests
         Click(Dialog.LogoBox)
         WaitFor(Function() IO.File.Exists(Log) AndAlso IO.File.ReadAllLines(Log).Length = 2)
     End Sub
+
+    <Fact>
+    Public Sub MailAddressStartsAMailToTheAuthor()
+        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "mail-program")
+        Dim Log As String = Recorder(Folder, "mailto:author@mail.example")
+        Environment.SetEnvironmentVariable("PATH", Folder & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        Start()
+        Click(Dialog.CopyrightLabel)
+        WaitFor(Function() IO.File.Exists(Log))
+    End Sub
 End Class
