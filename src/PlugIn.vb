@@ -18,6 +18,7 @@ Public Class PlugIn
         Dialog.PlugIn = Me
         Dialog.MakeCameraList(Camera.Presets)
 
+        ' The saved values go in before EnableEvents, so setting them runs no handler.
         DesiredSNR = My.Settings.DesiredSNR
         Gain = My.Settings.CustomCameraGain
         ReadoutNoise = My.Settings.CustomCameraReadoutNoise
