@@ -49,7 +49,7 @@ Public Class ReportDialog
     ''' </summary>
     Private Sub DesiredSNRValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            PlugIn.DesiredSNR = Double.Parse(DesiredSNRValue.Text.ToString)
+            PlugIn.DesiredSNR = Double.Parse(DesiredSNRValue.Text)
             My.Settings.DesiredSNR = PlugIn.DesiredSNR
         Catch ex As Exception
             DesiredSNRValue.Text = PlugIn.DesiredSNR.ToString
@@ -58,7 +58,7 @@ Public Class ReportDialog
     End Sub
     Private Sub ReadoutNoiseValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            PlugIn.ReadoutNoise = Double.Parse(ReadoutNoiseValue.Text.ToString)
+            PlugIn.ReadoutNoise = Double.Parse(ReadoutNoiseValue.Text)
             ' Any hand edit turns the selection into a custom camera.
             CameraComboBox.Text = "Custom camera"
             ' Gain and readout noise are saved together, so the stored custom camera always holds
@@ -73,7 +73,7 @@ Public Class ReportDialog
     End Sub
     Private Sub GainValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            PlugIn.Gain = Double.Parse(GainValue.Text.ToString)
+            PlugIn.Gain = Double.Parse(GainValue.Text)
             CameraComboBox.Text = "Custom camera"
             My.Settings.CustomCameraGain = PlugIn.Gain
             My.Settings.CustomCameraReadoutNoise = PlugIn.ReadoutNoise
