@@ -125,7 +125,7 @@ Public Class ReportDialog
 
         ' SelectedCamera is an Object, so Gain, ReadoutNoise and Name are bound late. Every list
         ' item must expose them, and the member case does not matter.
-        GainValue.Text = SelectedCamera.gain.ToString
+        GainValue.Text = SelectedCamera.Gain.ToString
         ReadoutNoiseValue.Text = SelectedCamera.ReadoutNoise.ToString
 
         AddHandler GainValue.TextChanged, AddressOf GainValue_TextChanged
@@ -134,7 +134,7 @@ Public Class ReportDialog
         My.Settings.CameraName = SelectedCamera.Name
         My.Settings.CustomCameraGain = SelectedCamera.Gain
         My.Settings.CustomCameraReadoutNoise = SelectedCamera.ReadoutNoise
-        PlugIn.Gain = SelectedCamera.gain
+        PlugIn.Gain = SelectedCamera.Gain
         PlugIn.ReadoutNoise = SelectedCamera.ReadoutNoise
     End Sub
 End Class
