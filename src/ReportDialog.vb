@@ -20,7 +20,7 @@ Public Class ReportDialog
     Private Sub Dismiss_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Dismiss_Button.Click
         Me.Close()
     End Sub
-    Private Sub SetBackGround_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetSkyButton.Click
+    Private Sub SetSkyButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetSkyButton.Click
         ' The sky level becomes the last measured average.
         PlugIn.Sky = PlugIn.LastAverage
     End Sub
@@ -83,7 +83,7 @@ Public Class ReportDialog
             Beep()
         End Try
     End Sub
-    Private Sub EmailLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles CopyrightLabel.LinkClicked
+    Private Sub CopyrightLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles CopyrightLabel.LinkClicked
         Process.Start("mailto:author@mail.example")
     End Sub
     ''' <summary>
