@@ -119,7 +119,7 @@ Public Class ReportDialog
         SelectedCamera = CameraComboBox.SelectedItem
 
         ' Detach the edit handlers while a preset fills the boxes, so the new text does not
-        ' relabel the choice as "Custom camera" or overwrite the saved custom values.
+        ' relabel the choice as "Custom camera".
         RemoveHandler GainValue.TextChanged, AddressOf GainValue_TextChanged
         RemoveHandler ReadoutNoiseValue.TextChanged, AddressOf ReadoutNoiseValue_TextChanged
 
